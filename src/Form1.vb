@@ -42,8 +42,8 @@ Partial Public Class Form1
         Panel1.Left = (Me.Width - Panel1.Width) / 2
         Panel1.Top = (Me.Height - Panel1.Height) / 2
         ProgressBar1.Left = Me.Width - ProgressBar1.Width - 3
-        AddContextmenu()
         initSprache()
+        AddContextmenu()
         Me.Show()
         Me.Refresh()
         ToolBar1.ImageList = ImageList2
@@ -164,7 +164,7 @@ Partial Public Class Form1
             pat = itm.RecurrencePattern.RecurrenceType.ToString
             item.SubItems.Add(pat)
             item.SubItems.Add(itm.Categories)
-            If cat <> "" Or cat <> "*.*" Then
+            If cat <> "" And cat <> "*.*" Then
                 item.Checked = True
             End If
             mCount += 1
@@ -349,6 +349,7 @@ Partial Public Class Form1
                     Ende = ListView1.Items.Item(i).SubItems.Item(2).Text
                     If mIndex = 1 Then pat = CInt(ListView1.Items.Item(i).SubItems.Item(3).Text)
                     If mIndex = 3 Then pat = -1
+                    dif = 0
                     dif = DateDiff(DateInterval.Day, CDate(Ende), Now)
                     If dif > 0 And pat = -1 Then
                         x = x + 1
