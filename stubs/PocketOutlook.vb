@@ -29,14 +29,13 @@ Namespace InTheHand.PocketOutlook
             Return New XDocument(New XElement("Outlook"))
         End Function
 
-        Function NextOid() As Integer
-            Return Load().Root.Elements().Select(Function(e) CInt(e.Attribute("Oid"))).DefaultIfEmpty().Max() + 1
-        End Function
-
-        ' Puts the item in place of the one with that Oid in the file as it stands now, or adds it;
-        ' Nothing deletes it.
+        ' Puts the item in place of the one with that Oid in the file as it stands now, or adds it,
+        ' a new one (Oid 0) with the next Oid; Nothing deletes it.
         Sub Change(ByVal oid As Integer, ByVal element As XElement)
             Dim doc As XDocument = Load()
+            If oid = 0 AndAlso element IsNot Nothing Then
+                element.SetAttributeValue("Oid", doc.Root.Elements().Select(Function(e) CInt(e.Attribute("Oid"))).DefaultIfEmpty().Max() + 1)
+            End If
             Dim old As XElement = doc.Root.Elements().FirstOrDefault(Function(e) CInt(e.Attribute("Oid")) = oid)
             If old Is Nothing Then doc.Root.Add(element) Else old.ReplaceWith(element)
             doc.Save(FilePath())
@@ -226,7 +225,6 @@ Namespace InTheHand.PocketOutlook
         End Property
 
         Public Sub Save()
-            If Oid = 0 Then SetValue("Oid", NextOid())
             Change(Oid, Element)
         End Sub
 
