@@ -335,7 +335,7 @@ Partial Public Class Form1
                         x = x + 1
                         ListView1.Items.Item(i + 1).Checked = True
                     End If
-                    val = CInt((i * 100) / ListView1.Items.Count - 2)
+                    val = CInt((i * 100) / (ListView1.Items.Count - 2))
                     rest = val Mod 1
                     If rest = 0 Then
                         ProgressBar1.Value = CInt(val)
@@ -355,7 +355,7 @@ Partial Public Class Form1
                         x = x + 1
                         ListView1.Items.Item(i).Checked = True
                     End If
-                    val = CInt((i * 100) / ListView1.Items.Count - 1)
+                    val = CInt((i * 100) / (ListView1.Items.Count - 1))
                     rest = val Mod 1
                     If rest = 0 Then
                         ProgressBar1.Value = CInt(val)
@@ -494,6 +494,7 @@ Partial Public Class Form1
             If ListView1.Items.Item(i).Checked = True Then x = x + 1
         Next
         If x = 0 Then
+            kal.Dispose()
             mouse(0)
             Exit Sub
         End If
@@ -503,6 +504,7 @@ Partial Public Class Form1
             If Sprache = 1 Then msg = MsgBox("Would you like delete all checked " & x & _
             " Appointments in the view?", 36, "Delete...")
             If msg = 7 Then
+                kal.Dispose()
                 mouse(0)
                 Exit Sub
             End If
@@ -521,6 +523,7 @@ Partial Public Class Form1
             If Sprache = 1 Then msg = MsgBox("Would you like delete all checked " & x & _
             " contacts in this view?", 36, "Delete...")
             If msg = 7 Then
+                kal.Dispose()
                 mouse(0)
                 Exit Sub
             End If
@@ -540,6 +543,7 @@ Partial Public Class Form1
             If Sprache = 1 Then msg = MsgBox("Would you like delete all checked " & x & _
             " Tasks in this view?", 36, "Delete...")
             If msg = 7 Then
+                kal.Dispose()
                 mouse(0)
                 Exit Sub
             End If
@@ -658,6 +662,7 @@ Partial Public Class Form1
         Dim li As ListView, i, id As Object
         If ListView1.Visible = True Then li = ListView1
         If ListView2.Visible = True Then li = ListView2
+        If li.SelectedIndices.Count = 0 Then Exit Sub
         i = li.SelectedIndices(0)
         id = li.Items.Item(i).SubItems.Item(1).Text
         Dim kal As New OutlookApplication
@@ -689,12 +694,19 @@ Partial Public Class Form1
         Dim li As ListView, i, id, nm, msg As Object
         If ListView1.Visible = True Then li = ListView1
         If ListView2.Visible = True Then li = ListView2
+        If li.SelectedIndices.Count = 0 Then
+            kal.Dispose()
+            Exit Sub
+        End If
         i = li.SelectedIndices(0)
         id = li.Items.Item(i).SubItems.Item(1).Text
         nm = li.Items.Item(i).Text
         If Sprache = 0 Then msg = MsgBox("Wollen Sie diesen Eintrag löschen? " & nm, 36, "Löschen...")
         If Sprache = 1 Then msg = MsgBox("Would you like delete the entry: " & nm & "?", 36, "Delete...")
-        If msg = 7 Then Exit Sub
+        If msg = 7 Then
+            kal.Dispose()
+            Exit Sub
+        End If
         Select Case mIndex
             Case 1
                 Dim jtm As Appointment

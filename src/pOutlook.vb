@@ -44,6 +44,7 @@ Module pOutlook
                 kto.Display()
 
                 kto.Dispose()
+                app.Dispose()
                 kto = Nothing
                 app = Nothing
             Case 3
@@ -57,6 +58,7 @@ Module pOutlook
                 ta.Display()
 
                 ta.Dispose()
+                app.Dispose()
                 ta = Nothing
                 app = Nothing
         End Select

@@ -1,13 +1,15 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ' Each test opens Form1 as the program starts it, on a store file of its own, and works its menus and
-' buttons. Dialogs (the shareware notice) are closed as they come, their titles kept in notices.
+' buttons. Dialogs (the shareware notice, questions) are answered as they come, with answer, their titles
+' kept in notices.
 Public Class FormTests
     Implements IDisposable
 
     Private ReadOnly store As String = Path.GetTempFileName()
     Private ReadOnly notices As New List(Of String)
     Private ReadOnly dialogs As New Timer With {.Interval = 100}
+    Private answer As DialogResult = DialogResult.OK
     Private form As Form1
 
     Public Sub New()
@@ -41,7 +43,7 @@ Public Class FormTests
     Private Sub CloseDialogs(ByVal sender As Object, ByVal e As EventArgs)
         For Each dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot form).ToArray()
             notices.Add(dialog.Text)
-            dialog.Close()
+            dialog.DialogResult = answer
         Next
     End Sub
 
@@ -193,12 +195,30 @@ Public Class FormTests
         form.MenuItem10.PerformClick()
         Dim output As New StringWriter, stdout As TextWriter = Console.Out
         Console.SetOut(output)
+        ' With nothing selected, Open opens nothing.
+        form.ListView1.ContextMenu.MenuItems(1).PerformClick()
         form.ListView1.Items(1).Selected = True
         form.ListView1.ContextMenu.MenuItems(1).PerformClick()
         form.ListView1.Items(0).Checked = True
         form.MenuItem25.PerformClick()
         Console.SetOut(stdout)
         Assert.Equal({"Display: Contact 7 ""Meier, Anna""", "SendToInfrared: Contact 8 ""Albers, Bert"""}, output.ToString().Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries))
+    End Sub
+
+    <Fact>
+    Sub DeleteFromTheContextMenuRemovesTheSelectedEntryOnly()
+        Open("en-US")
+        form.MenuItem10.PerformClick()
+        answer = DialogResult.No
+        form.ListView1.Items(1).Selected = True
+        form.ListView1.ContextMenu.MenuItems(2).PerformClick()
+        Assert.Equal({"7", "8"}, XDocument.Load(store).Root.Elements("Contact").Select(Function(e) e.@Oid))
+        answer = DialogResult.Yes
+        form.ListView1.ContextMenu.MenuItems(2).PerformClick()
+        Assert.Equal({"Albers, Bert"}, Entries())
+        ' With nothing selected, Delete deletes nothing.
+        form.ListView1.ContextMenu.MenuItems(2).PerformClick()
+        Assert.Equal({"8"}, XDocument.Load(store).Root.Elements("Contact").Select(Function(e) e.@Oid))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
