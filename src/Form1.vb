@@ -511,7 +511,7 @@ Partial Public Class Form1
             For i = li.Items.Count - 1 To 0 Step -1
                 If li.Items.Item(i).Checked = True Then
                     id = li.Items.Item(i).SubItems.Item(1).Text
-                    jtm = DirectCast(kal.GetItemFromOid(CInt(id), ItemType.Appointment), Appointment)
+                    jtm = kal.GetItemFromOid(CInt(id), ItemType.Appointment)
                     jtm.Delete()
                 End If
             Next
@@ -531,7 +531,7 @@ Partial Public Class Form1
             For i = li.Items.Count - 1 To 0 Step -1
                 If li.Items.Item(i).Checked = True Then
                     id = li.Items.Item(i).SubItems.Item(1).Text
-                    ctm = DirectCast(kal.GetItemFromOid(CInt(id), ItemType.Contact), Contact)
+                    ctm = kal.GetItemFromOid(CInt(id), ItemType.Contact)
                     ctm.Delete()
                 End If
             Next
@@ -551,7 +551,7 @@ Partial Public Class Form1
             For i = li.Items.Count - 1 To 0 Step -1
                 If li.Items.Item(i).Checked = True Then
                     id = li.Items.Item(i).SubItems.Item(1).Text
-                    ttm = DirectCast(kal.GetItemFromOid(CInt(id), ItemType.Task), Task)
+                    ttm = kal.GetItemFromOid(CInt(id), ItemType.Task)
                     ttm.Delete()
                 End If
             Next
@@ -670,19 +670,19 @@ Partial Public Class Form1
         Select Case mIndex
             Case 1
                 Dim jtm As Appointment
-                jtm = DirectCast(kal.GetItemFromOid(CInt(id), ItemType.Appointment), Appointment)
+                jtm = kal.GetItemFromOid(CInt(id), ItemType.Appointment)
                 jtm.Display()
                 jtm.Dispose()
                 kal.Dispose()
             Case 2
                 Dim ctm As Contact
-                ctm = DirectCast(kal.GetItemFromOid(CInt(id), ItemType.Contact), Contact)
+                ctm = kal.GetItemFromOid(CInt(id), ItemType.Contact)
                 ctm.Display()
                 ctm.Dispose()
                 kal.Dispose()
             Case 3
                 Dim ttm As Task
-                ttm = DirectCast(kal.GetItemFromOid(CInt(id), ItemType.Task), Task)
+                ttm = kal.GetItemFromOid(CInt(id), ItemType.Task)
                 ttm.Display()
                 ttm.Dispose()
                 kal.Dispose()
@@ -710,15 +710,15 @@ Partial Public Class Form1
         Select Case mIndex
             Case 1
                 Dim jtm As Appointment
-                jtm = DirectCast(kal.GetItemFromOid(CInt(id), ItemType.Appointment), Appointment)
+                jtm = kal.GetItemFromOid(CInt(id), ItemType.Appointment)
                 jtm.Delete()
             Case 2
                 Dim ctm As Contact
-                ctm = DirectCast(kal.GetItemFromOid(CInt(id), ItemType.Contact), Contact)
+                ctm = kal.GetItemFromOid(CInt(id), ItemType.Contact)
                 ctm.Delete()
             Case 3
                 Dim ttm As Task
-                ttm = DirectCast(kal.GetItemFromOid(CInt(id), ItemType.Task), Task)
+                ttm = kal.GetItemFromOid(CInt(id), ItemType.Task)
                 ttm.Delete()
         End Select
         kal.Dispose()
@@ -757,7 +757,7 @@ Partial Public Class Form1
             For i = li.Items.Count - 1 To 0 Step -1
                 If li.Items.Item(i).Checked = True Then
                     id = li.Items.Item(i).SubItems.Item(1).Text
-                    atm = DirectCast(kal.GetItemFromOid(CInt(id), ItemType.Appointment), Appointment)
+                    atm = kal.GetItemFromOid(CInt(id), ItemType.Appointment)
                     atm.ReminderSet = ein
                     atm.Save()
                 End If
@@ -770,7 +770,7 @@ Partial Public Class Form1
             For i = li.Items.Count - 1 To 0 Step -1
                 If li.Items.Item(i).Checked = True Then
                     id = li.Items.Item(i).SubItems.Item(1).Text
-                    ttm = DirectCast(kal.GetItemFromOid(CInt(id), ItemType.Task), Task)
+                    ttm = kal.GetItemFromOid(CInt(id), ItemType.Task)
                     ttm.ReminderSet = ein
                     ttm.Save()
                 End If
@@ -837,7 +837,7 @@ Partial Public Class Form1
                 For i = 0 To lvw.Items.Count - 1
                     If lvw.Items(i).Checked = True Then
                         id = lvw.Items(i).SubItems.Item(1).Text
-                        atm = DirectCast(ol.GetItemFromOid(CInt(id), ItemType.Appointment), Appointment)
+                        atm = ol.GetItemFromOid(CInt(id), ItemType.Appointment)
                         fl.AddItemToInfraredFolder(ItemType.Appointment, atm)
                     End If
                 Next
@@ -845,7 +845,7 @@ Partial Public Class Form1
                 For i = 0 To lvw.Items.Count - 1
                     If lvw.Items(i).Checked = True Then
                         id = lvw.Items(i).SubItems.Item(1).Text
-                        ctm = DirectCast(ol.GetItemFromOid(CInt(id), ItemType.Contact), Contact)
+                        ctm = ol.GetItemFromOid(CInt(id), ItemType.Contact)
                         fl.AddItemToInfraredFolder(ItemType.Contact, ctm)
                     End If
                 Next
@@ -853,7 +853,7 @@ Partial Public Class Form1
                 For i = 0 To lvw.Items.Count - 1
                     If lvw.Items(i).Checked = True Then
                         id = lvw.Items(i).SubItems.Item(1).Text
-                        ttm = DirectCast(ol.GetItemFromOid(CInt(id), ItemType.Task), Task)
+                        ttm = ol.GetItemFromOid(CInt(id), ItemType.Task)
                         fl.AddItemToInfraredFolder(ItemType.Task, ttm)
                     End If
                 Next
