@@ -213,7 +213,7 @@ Partial Public Class Form1
             itms = itms.Restrict("[Categories] = """ & cat & """")
         End If
         Dim val, i As Object, itm As Contact
-        Dim sub1, pat As Object
+        Dim sub1 As Object
         Dim mCount As Object
         mCount = 0
         Dim item As ListViewItem
@@ -312,8 +312,8 @@ Partial Public Class Form1
         suchstr = LCase(suchstr)
         mouse(11)
         Dim i As Integer
-        Dim x, val, id, rest As Object
-        Dim sub1, sub2, inDate As Object
+        Dim x, val, rest As Object
+        Dim sub1, sub2 As Object
         Dim Ende, dif, pat As Object
         For i = 0 To ListView1.Items.Count - 1
             ListView1.Items(i).Checked = False
@@ -327,10 +327,8 @@ Partial Public Class Form1
                 For i = 0 To ListView1.Items.Count - 2
                     sub1 = ""
                     sub2 = ""
-                    inDate = ""
                     sub1 = LCase(ListView1.Items.Item(i).Text)
                     sub2 = LCase(ListView1.Items.Item(i + 1).Text)
-                    id = ListView1.Items.Item(i + 1).SubItems.Item(1).Text
                     If sub1 = sub2 Then
                         x = x + 1
                         ListView1.Items.Item(i + 1).Checked = True
@@ -344,8 +342,6 @@ Partial Public Class Form1
             Case "~"
                 If mIndex = 2 Then Exit Sub
                 For i = 0 To ListView1.Items.Count - 1
-                    sub1 = LCase(ListView1.Items.Item(i).Text)
-                    id = ListView1.Items.Item(i).SubItems.Item(1).Text
                     Ende = ListView1.Items.Item(i).SubItems.Item(2).Text
                     If mIndex = 1 Then pat = CInt(ListView1.Items.Item(i).SubItems.Item(3).Text)
                     If mIndex = 3 Then pat = -1
@@ -365,7 +361,6 @@ Partial Public Class Form1
                 For i = 0 To ListView1.Items.Count - 1
                     Dim l As Object
                     l = LCase(ListView1.Items.Item(i).Text)
-                    id = ListView1.Items.Item(i).SubItems.Item(1).Text
                     Dim f As Object
                     f = InStr(1, l, suchstr, CompareMethod.Binary)
                     If f > 0 Then
@@ -751,7 +746,7 @@ Partial Public Class Form1
         Dim li As ListView
         If ListView1.Visible = True Then li = ListView1
         If ListView2.Visible = True Then li = ListView2
-        Dim i, id, x As Object, atm As Appointment, ttm As Task
+        Dim i, id As Object, atm As Appointment, ttm As Task
         If mIndex = 1 Then
             mouse(11)
             For i = li.Items.Count - 1 To 0 Step -1
@@ -830,8 +825,7 @@ Partial Public Class Form1
         If ListView2.Visible = True Then lvw = ListView2
         Dim ol As New OutlookApplication, fl As Folder
         fl = ol.GetDefaultFolder(Folders.Infrared)
-        Dim ttm As Task, ctm As Contact, atm As Appointment, id, i, itm As Object
-        Dim t As ItemType
+        Dim ttm As Task, ctm As Contact, atm As Appointment, id, i As Object
         Select Case mIndex
             Case 1
                 For i = 0 To lvw.Items.Count - 1
@@ -864,8 +858,6 @@ Partial Public Class Form1
         ttm.Dispose()
         ol.Dispose()
         fl.Dispose()
-        itm = Nothing
-        t = Nothing
         ol = Nothing
 
     End Sub
@@ -1022,7 +1014,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub MenuItem19_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem19.Click
-        Dim i, x As Object
+        Dim i As Object
         For i = 0 To ListView1.Items.Count - 1
             ListView1.Items.Item(i).Checked = True
         Next i
@@ -1035,7 +1027,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub MenuItem29_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem29.Click
-        Dim i, x As Object
+        Dim i As Object
         For i = 0 To ListView1.Items.Count - 1
             ListView1.Items.Item(i).Checked = False
         Next i
