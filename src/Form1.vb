@@ -498,7 +498,7 @@ Partial Public Class Form1
             " Kalendereinträge in der aktuellen Ansicht löschen?", 36, "Löschen...")
             If Sprache = 1 Then msg = MsgBox("Would you like delete all checked " & x & _
             " Appointments in the view?", 36, "Delete...")
-            If msg = 7 Then
+            If msg = MsgBoxResult.No Then
                 kal.Dispose()
                 mouse(0)
                 Exit Sub
@@ -517,7 +517,7 @@ Partial Public Class Form1
             " Kontakteinträge in der aktuellen Ansicht löschen?", 36, "Löschen...")
             If Sprache = 1 Then msg = MsgBox("Would you like delete all checked " & x & _
             " contacts in this view?", 36, "Delete...")
-            If msg = 7 Then
+            If msg = MsgBoxResult.No Then
                 kal.Dispose()
                 mouse(0)
                 Exit Sub
@@ -537,7 +537,7 @@ Partial Public Class Form1
             " Aufgaben in der aktuellen Ansicht löschen?", 36, "Löschen...")
             If Sprache = 1 Then msg = MsgBox("Would you like delete all checked " & x & _
             " Tasks in this view?", 36, "Delete...")
-            If msg = 7 Then
+            If msg = MsgBoxResult.No Then
                 kal.Dispose()
                 mouse(0)
                 Exit Sub
@@ -698,7 +698,7 @@ Partial Public Class Form1
         nm = li.Items.Item(i).Text
         If Sprache = 0 Then msg = MsgBox("Wollen Sie diesen Eintrag löschen? " & nm, 36, "Löschen...")
         If Sprache = 1 Then msg = MsgBox("Would you like delete the entry: " & nm & "?", 36, "Delete...")
-        If msg = 7 Then
+        If msg = MsgBoxResult.No Then
             kal.Dispose()
             Exit Sub
         End If
@@ -992,8 +992,8 @@ Partial Public Class Form1
 
     Private Sub MenuItem26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem26.Click
         If VersionOS() >= 2005 Then
-            If Sprache = 0 Then MsgBox("Der Infrarotempfang-Dialog wird ab WM 5.0 nicht mehr unterstützt.", 64, "Infrarot")
-            If Sprache = 1 Then MsgBox("The Infrared receive dialog don't support at WM 5.0", 64, "Infrared")
+            If Sprache = 0 Then MsgBox("Der Infrarotempfang-Dialog wird ab WM 5.0 nicht mehr unterstützt.", MsgBoxStyle.Information, "Infrarot")
+            If Sprache = 1 Then MsgBox("The Infrared receive dialog don't support at WM 5.0", MsgBoxStyle.Information, "Infrared")
             Exit Sub
         Else
             Dim ol As New OutlookApplication

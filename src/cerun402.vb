@@ -37,7 +37,7 @@ Module cerun402
     End Sub
 
     Sub Programminfo2()
-        MsgBox(app & " " & ver, 64, "Info")
+        MsgBox(app & " " & ver, MsgBoxStyle.Information, "Info")
     End Sub
 
     Sub mailTorvirel()
