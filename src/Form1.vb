@@ -482,7 +482,7 @@ Partial Public Class Form1
         mouse(11)
         Dim li As ListView, i, id, x, msg As Object
         Dim kal As New OutlookApplication
-        Dim jtm As Appointment
+        Dim atm As Appointment
         If ListView1.Visible = True Then li = ListView1
         If ListView2.Visible = True Then li = ListView2
         For i = 0 To ListView1.Items.Count - 1
@@ -506,8 +506,8 @@ Partial Public Class Form1
             For i = li.Items.Count - 1 To 0 Step -1
                 If li.Items.Item(i).Checked = True Then
                     id = li.Items.Item(i).SubItems.Item(1).Text
-                    jtm = kal.GetItemFromOid(CInt(id), ItemType.Appointment)
-                    jtm.Delete()
+                    atm = kal.GetItemFromOid(CInt(id), ItemType.Appointment)
+                    atm.Delete()
                 End If
             Next
             readKalender()
@@ -664,10 +664,10 @@ Partial Public Class Form1
 
         Select Case mIndex
             Case 1
-                Dim jtm As Appointment
-                jtm = kal.GetItemFromOid(CInt(id), ItemType.Appointment)
-                jtm.Display()
-                jtm.Dispose()
+                Dim atm As Appointment
+                atm = kal.GetItemFromOid(CInt(id), ItemType.Appointment)
+                atm.Display()
+                atm.Dispose()
                 kal.Dispose()
             Case 2
                 Dim ctm As Contact
@@ -704,9 +704,9 @@ Partial Public Class Form1
         End If
         Select Case mIndex
             Case 1
-                Dim jtm As Appointment
-                jtm = kal.GetItemFromOid(CInt(id), ItemType.Appointment)
-                jtm.Delete()
+                Dim atm As Appointment
+                atm = kal.GetItemFromOid(CInt(id), ItemType.Appointment)
+                atm.Delete()
             Case 2
                 Dim ctm As Contact
                 ctm = kal.GetItemFromOid(CInt(id), ItemType.Contact)
