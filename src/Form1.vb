@@ -685,23 +685,17 @@ Partial Public Class Form1
     End Sub
 
     Private Sub cmenuItem3_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim kal As New OutlookApplication
         Dim li As ListView, i, id, nm, msg As Object
         If ListView1.Visible = True Then li = ListView1
         If ListView2.Visible = True Then li = ListView2
-        If li.SelectedIndices.Count = 0 Then
-            kal.Dispose()
-            Exit Sub
-        End If
+        If li.SelectedIndices.Count = 0 Then Exit Sub
         i = li.SelectedIndices(0)
         id = li.Items.Item(i).SubItems.Item(1).Text
         nm = li.Items.Item(i).Text
         If Sprache = 0 Then msg = MsgBox("Wollen Sie diesen Eintrag löschen? " & nm, 36, "Löschen...")
         If Sprache = 1 Then msg = MsgBox("Would you like delete the entry: " & nm & "?", 36, "Delete...")
-        If msg = MsgBoxResult.No Then
-            kal.Dispose()
-            Exit Sub
-        End If
+        If msg = MsgBoxResult.No Then Exit Sub
+        Dim kal As New OutlookApplication
         Select Case mIndex
             Case 1
                 Dim atm As Appointment
